@@ -150,6 +150,32 @@ namespace BrimeRel {
     }
     
     /// <summary>
+    /// Coclass interface: the dispatch interface and the event interface under the class's own
+    /// name, so that callers can write new VelveRoExV2() for the creatable class.
+    /// </summary>
+    [ComImport()]
+    [Guid("C788307E-8EB4-46AD-91F4-80466604D7FA")]
+    [CoClass(typeof(VelveRoExV2Class))]
+    public interface VelveRoExV2 : _DVelveRoExV2, _DVelveRoExV2Events_Event {
+    }
+    
+    /// <summary>
+    /// .NET events for the source interface; the event provider ties them to the connection point.
+    /// </summary>
+    [ComEventInterface(typeof(_DVelveRoExV2Events), typeof(_DVelveRoExV2Events_EventProvider))]
+    [TypeLibType(TypeLibTypeFlags.FHidden)]
+    [ComVisible(false)]
+    public interface _DVelveRoExV2Events_Event {
+        event _DVelveRoExV2Events_OnStatusEventEventHandler OnStatusEvent;
+        
+        event _DVelveRoExV2Events_OnTextEventEventHandler OnTextEvent;
+        
+        event _DVelveRoExV2Events_OnConnectionEventEventHandler OnConnectionEvent;
+        
+        event _DVelveRoExV2Events_OnAddConferenceEventEventHandler OnAddConferenceEvent;
+    }
+    
+    /// <summary>
     /// Source interface for events the component raises. Each DispId here must match the event
     /// numbering in the type library, or a sink will receive the wrong callback or none.
     /// </summary>
@@ -180,19 +206,15 @@ namespace BrimeRel {
     /// Delegate shapes mirror the event sink methods one to one. Parameter order and BSTR
     /// marshalling must stay equal to _DVelveRoExV2Events.
     /// </summary>
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
     [ComVisible(false)]
     public delegate void _DVelveRoExV2Events_OnStatusEventEventHandler(int StatusCode, [MarshalAs(UnmanagedType.BStr)] string IP, int Port);
     
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
     [ComVisible(false)]
     public delegate void _DVelveRoExV2Events_OnTextEventEventHandler([MarshalAs(UnmanagedType.BStr)] string TextMsg, [MarshalAs(UnmanagedType.BStr)] string IP, int Port);
     
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
     [ComVisible(false)]
     public delegate void _DVelveRoExV2Events_OnConnectionEventEventHandler([MarshalAs(UnmanagedType.BStr)] string IP, int Port);
     
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
     [ComVisible(false)]
     public delegate void _DVelveRoExV2Events_OnAddConferenceEventEventHandler([MarshalAs(UnmanagedType.BStr)] string IP, int Port);
 }

@@ -163,5 +163,13 @@ namespace BrimeRel {
 		[DispId(30)]
 		[MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall)]
 		public virtual extern int GetInBoundDataRate();
+		
+		public virtual extern event _DVelveRoExV2Events_OnStatusEventEventHandler OnStatusEvent;
+		
+		public virtual extern event _DVelveRoExV2Events_OnTextEventEventHandler OnTextEvent;
+		
+		public virtual extern event _DVelveRoExV2Events_OnConnectionEventEventHandler OnConnectionEvent;
+		
+		public virtual extern event _DVelveRoExV2Events_OnAddConferenceEventEventHandler OnAddConferenceEvent;
 	}
 }
