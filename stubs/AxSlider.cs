@@ -10,6 +10,7 @@ namespace AxComctlLib {
         public AxSlider() {
             // The designer's size holds, as it does for the ActiveX slider.
             this.AutoSize = false;
+            this.ValueChanged += (sender, e) => this.Change?.Invoke(this, e);
         }
 
         public ContainerControl ContainingControl { get; set; }
@@ -17,10 +18,5 @@ namespace AxComctlLib {
         public System.Windows.Forms.AxHost.State OcxState { get; set; }
 
         public event EventHandler Change;
-
-        protected override void OnValueChanged(EventArgs e) {
-            base.OnValueChanged(e);
-            this.Change?.Invoke(this, e);
-        }
     }
 }

@@ -85,6 +85,8 @@ namespace Stubs {
             }
             Socket opened = new Socket(AddressFamily.InterNetwork, SocketType.Dgram, ProtocolType.Udp);
             try {
+                // Mono reuses addresses by default; a port that another socket holds must fail.
+                opened.SetSocketOption(SocketOptionLevel.Socket, SocketOptionName.ReuseAddress, false);
                 opened.Bind(new IPEndPoint(IPAddress.Any, ListenPort));
             }
             catch (Exception) {
