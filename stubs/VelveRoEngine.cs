@@ -1,8 +1,8 @@
 // Stand-in for the native VelveRo call-engine ActiveX control (CLSID C000D3FF-...), which needs COM
 // and Windows. Its network work is real: UDP datagrams between running copies of the program, each
 // on its own listen port. Its sound devices are plain stand-ins: the microphone gives a steady tone,
-// the speaker drops what it is given. It accepts no licence key. A Windows Forms timer drives it,
-// so its events are raised on the thread that created it (the window's), as the control's are.
+// the speaker drops what it is given. It accepts no licence key. Windows Forms timers drive it, so
+// its events are raised on the thread that created it (the window's), as the control's are.
 namespace Stubs {
     using System;
     using System.Collections.Generic;
@@ -39,6 +39,10 @@ namespace Stubs {
 
         private readonly EventConnectionPoint events = new EventConnectionPoint();
         private readonly Timer timer = new Timer { Interval = 10 };
+        // Events wait here for their own timer, so that a handler that opens a modal box holds
+        // back only the events after it, while the network work goes on.
+        private readonly Timer raiser = new Timer { Interval = 10 };
+        private readonly Queue<Action<_DVelveRoExV2Events>> raised = new Queue<Action<_DVelveRoExV2Events>>();
         private readonly Stopwatch clock = Stopwatch.StartNew();
         private readonly ByteCounter inBound = new ByteCounter(), outBound = new ByteCounter();
 
@@ -61,6 +65,12 @@ namespace Stubs {
 
         public VelveRoEngine() {
             this.timer.Tick += (sender, e) => this.Work();
+            this.raiser.Tick += (sender, e) => {
+                while (this.raised.Count > 0) {
+                    this.events.Raise(this.raised.Dequeue());
+                }
+            };
+            this.raiser.Start();
         }
 
         private bool Online => this.socket != null;
@@ -361,6 +371,7 @@ namespace Stubs {
                 this.UnInitialize();
             }
             this.timer.Dispose();
+            this.raiser.Dispose();
         }
 
         private static IPEndPoint Parse(string ip, int port) {
@@ -369,7 +380,7 @@ namespace Stubs {
         }
 
         private void RaiseStatus(int code, IPEndPoint peer) {
-            this.events.Raise(sink => sink.OnStatusEvent(code, peer.Address.ToString(), peer.Port));
+            this.raised.Enqueue(sink => sink.OnStatusEvent(code, peer.Address.ToString(), peer.Port));
         }
 
         private int Send(IPEndPoint peer, byte kind, byte[] payload = null) {
@@ -386,8 +397,6 @@ namespace Stubs {
 
         /// <summary>
         /// One timer tick: handles what arrived, ends what timed out, then sends the frames due.
-        /// Event handlers may open a modal box whose loop ticks again, so each step reads the state
-        /// afresh.
         /// </summary>
         private void Work() {
             byte[] buffer = new byte[65536];
@@ -439,10 +448,10 @@ namespace Stubs {
                         this.Send(peer, InConversation);
                     } else if (kind == Call) {
                         this.incomingCalls.Add(peer);
-                        this.events.Raise(sink => sink.OnConnectionEvent(peer.Address.ToString(), peer.Port));
+                        this.raised.Enqueue(sink => sink.OnConnectionEvent(peer.Address.ToString(), peer.Port));
                     } else {
                         this.invitations.Add(peer);
-                        this.events.Raise(sink => sink.OnAddConferenceEvent(peer.Address.ToString(), peer.Port));
+                        this.raised.Enqueue(sink => sink.OnAddConferenceEvent(peer.Address.ToString(), peer.Port));
                     }
                     break;
                 case Busy:
@@ -496,7 +505,7 @@ namespace Stubs {
                     if (member) {
                         this.inBound.Add(length, this.Now);
                         string text = Encoding.UTF8.GetString(payload);
-                        this.events.Raise(sink => sink.OnTextEvent(text, peer.Address.ToString(), peer.Port));
+                        this.raised.Enqueue(sink => sink.OnTextEvent(text, peer.Address.ToString(), peer.Port));
                     }
                     break;
                 case Voice:

@@ -10,6 +10,8 @@ Friend NotInheritable Class Windows
     Public ReadOnly Messages As New List(Of String)
     ''' <summary>The button clicked in a Yes/No box; a box without it gets its first button.</summary>
     Public Answer As DialogResult = DialogResult.Yes
+    ''' <summary>Runs once, when the next box is open and before it is answered.</summary>
+    Public BeforeAnswer As Action
     Private ReadOnly Opened As New List(Of MainForm)
     Private ReadOnly Answered As New HashSet(Of Form)
     Private WithEvents Answerer As New Timer With {.Interval = 50}
@@ -29,9 +31,17 @@ Friend NotInheritable Class Windows
     End Function
 
     ''' <summary>Types the callee's address into the caller's remote settings.</summary>
-    Public Shared Sub Address(caller As MainForm, callee As MainForm)
+    Public Shared Sub Address(caller As MainForm, calleePort As Integer)
         caller.ComboRemoteIP.Text = "127.0.0.1"
-        caller.TxtRemotPort.Text = callee.TxtListenPort.Text
+        caller.TxtRemotPort.Text = calleePort.ToString()
+    End Sub
+
+    ''' <summary>Clicks Start Conversation and waits until the call is answered or fails.</summary>
+    Public Sub StartConversation(caller As MainForm, calleePort As Integer)
+        Dim before = caller.EditStatus.Text
+        Address(caller, calleePort)
+        caller.BtnStartConversation.PerformClick()
+        WaitUntil(Function() caller.EditStatus.Text <> before AndAlso Not caller.EditStatus.Text.StartsWith("Connecting"))
     End Sub
 
     Public Sub Pump(milliseconds As Integer)
@@ -54,8 +64,11 @@ Friend NotInheritable Class Windows
         For Each box In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Visible AndAlso Not TypeOf f Is MainForm).ToList()
             If Not Answered.Add(box) Then Continue For
             Messages.Add(CStr(box.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(box)))
+            Dim before = BeforeAnswer
+            BeforeAnswer = Nothing
+            If before IsNot Nothing Then before()
             Dim buttons = box.Controls.OfType(Of Button)()
-            Dim chosen = buttons.FirstOrDefault(Function(b) b.DialogResult = Answer)
+            Dim chosen = buttons.FirstOrDefault(Function(b) b.Text.Replace("&", "") = Answer.ToString())
             If chosen Is Nothing Then chosen = buttons.First()
             chosen.PerformClick()
         Next

@@ -1,10 +1,21 @@
 namespace AxBrimeRel.Tests {
+    using System;
     using System.Collections.Generic;
     using BrimeRel;
     using Stubs;
     using Xunit;
 
     public class LibraryTests {
+
+        /// <summary>
+        /// Lets the engine's timers run on this thread, as the window's message loop does.
+        /// </summary>
+        private static void Pump() {
+            DateTime until = DateTime.Now.AddMilliseconds(100);
+            while (DateTime.Now < until) {
+                System.Windows.Forms.Application.DoEvents();
+            }
+        }
 
         [Fact]
         public void WrapperThrowsInvalidActiveXStateBeforeItsEngineExists() {
@@ -24,6 +35,7 @@ namespace AxBrimeRel.Tests {
                 control.OnStatusEvent += (sender, e) => statuses.Add(e.statusCode + " " + e.iP + ":" + e.port + (sender == control));
                 Assert.True(control.Initialize(41102));
                 Assert.True(control.Connect("127.0.0.1", 41103, 20));
+                Pump();
                 Assert.Equal(new[] { "51 127.0.0.1:41103True" }, statuses);
                 Assert.False(control.Connect("127.0.0.1", 41103, 20));
                 Assert.Equal(12, control.GetLastError());
@@ -42,12 +54,15 @@ namespace AxBrimeRel.Tests {
                 events.OnStatusEvent += (code, ip, port) => heard.Add("second " + code);
                 Assert.True(engine.Initialize(41104));
                 engine.Connect("127.0.0.1", 41105, 20);
+                Pump();
                 events.OnStatusEvent -= first;
                 engine.Disconnect();
                 engine.Connect("127.0.0.1", 41105, 20);
+                Pump();
                 provider.Dispose();
                 engine.Disconnect();
                 engine.Connect("127.0.0.1", 41105, 20);
+                Pump();
                 Assert.Equal(new[] { "first 51 127.0.0.1:41105", "second 51", "second 51" }, heard);
             }
         }
