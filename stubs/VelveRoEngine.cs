@@ -69,8 +69,10 @@ namespace Stubs {
                 while (this.raised.Count > 0) {
                     this.events.Raise(this.raised.Dequeue());
                 }
+                if (!this.Online) {
+                    this.raiser.Stop();
+                }
             };
-            this.raiser.Start();
         }
 
         private bool Online => this.socket != null;
@@ -105,6 +107,7 @@ namespace Stubs {
             }
             this.socket = opened;
             this.timer.Start();
+            this.raiser.Start();
             return true;
         }
 
