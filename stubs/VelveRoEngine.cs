@@ -162,28 +162,11 @@ namespace Stubs {
         }
 
         public bool AcceptIncomingCall(string IP, int Port, int TimeOut) {
-            IPEndPoint peer = Parse(IP, Port);
-            if (!this.Online) {
-                return this.Fail(10);
-            }
-            if (!this.incomingCalls.Remove(peer)) {
-                return this.Fail(15);
-            }
-            this.members[peer] = this.Now;
-            this.Send(peer, Accept);
-            return true;
+            return this.Answer(this.incomingCalls, IP, Port, Accept);
         }
 
         public bool CancelIncomingCall(string IP, int Port) {
-            IPEndPoint peer = Parse(IP, Port);
-            if (!this.Online) {
-                return this.Fail(10);
-            }
-            if (!this.incomingCalls.Remove(peer)) {
-                return this.Fail(15);
-            }
-            this.Send(peer, Reject);
-            return true;
+            return this.Answer(this.incomingCalls, IP, Port, Reject);
         }
 
         public bool AddInConf(string IP, int Port, int TimeOut) {
@@ -211,27 +194,29 @@ namespace Stubs {
         }
 
         public bool AcceptAddInConf(string IP, int Port, int TimeOut) {
-            IPEndPoint peer = Parse(IP, Port);
-            if (!this.Online) {
-                return this.Fail(10);
-            }
-            if (!this.invitations.Remove(peer)) {
-                return this.Fail(15);
-            }
-            this.members[peer] = this.Now;
-            this.Send(peer, Join);
-            return true;
+            return this.Answer(this.invitations, IP, Port, Join);
         }
 
         public bool CancelAddInConf(string IP, int Port) {
-            IPEndPoint peer = Parse(IP, Port);
+            return this.Answer(this.invitations, IP, Port, Decline);
+        }
+
+        /// <summary>
+        /// Answers the call or the invitation that waits from this address; Accept and Join make
+        /// the one who asked a member.
+        /// </summary>
+        private bool Answer(List<IPEndPoint> waiting, string ip, int port, byte answer) {
+            IPEndPoint peer = Parse(ip, port);
             if (!this.Online) {
                 return this.Fail(10);
             }
-            if (!this.invitations.Remove(peer)) {
+            if (!waiting.Remove(peer)) {
                 return this.Fail(15);
             }
-            this.Send(peer, Decline);
+            if (answer == Accept || answer == Join) {
+                this.members[peer] = this.Now;
+            }
+            this.Send(peer, answer);
             return true;
         }
 

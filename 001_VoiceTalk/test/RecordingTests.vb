@@ -58,6 +58,8 @@ Public Class RecordingTests
             windows.StartConversation(caller, 41404)
             caller.CheckMuteMic.Checked = True
             caller.CheckSpkMute.Checked = True
+            ' Sound played before the mute may still finish its frame.
+            windows.Pump(100)
             Assert.DoesNotContain(Record(windows, caller), Function(sample) sample <> 0)
             caller.BtnResetRecordBuffer.PerformClick()
             ' The other side's tone comes through the speaker again.
