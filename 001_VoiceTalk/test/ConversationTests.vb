@@ -7,10 +7,7 @@ Public Class ConversationTests
         Using windows As New Windows(licensed:=True)
             Dim caller = windows.Open(41301)
             windows.Open(41302)
-            Windows.Address(caller, 41302)
-            caller.BtnStartConversation.PerformClick()
-            windows.WaitUntil(Function() caller.EditStatus.Text = "Connecting to Person [IP: 127.0.0.1]")
-            windows.WaitUntil(Function() caller.EditStatus.Text <> "Connecting to Person [IP: 127.0.0.1]")
+            windows.StartConversation(caller, 41302)
             Assert.Equal(Connected, caller.EditStatus.Text)
             Assert.Equal({"127.0.0.1"}, caller.ComboRemoteIP.Items.Cast(Of String)())
             Assert.Equal("Do you want to accept?", windows.Messages.Last())
@@ -80,7 +77,7 @@ Public Class ConversationTests
             ' An empty box is not sent.
             caller.BtnSendText.PerformClick()
             windows.Pump(300)
-            Assert.Equal(1, caller.ListReceiveMsg.Items.Count + callee.ListReceiveMsg.Items.Count - 1)
+            Assert.Equal({1, 1}, {caller.ListReceiveMsg.Items.Count, callee.ListReceiveMsg.Items.Count})
         End Using
     End Sub
 
@@ -93,8 +90,7 @@ Public Class ConversationTests
             windows.StartConversation(first, 41313)
             first.TxtRemotPort.Text = "41314"
             first.BtnAddConversation.PerformClick()
-            windows.WaitUntil(Function() first.EditStatus.Text = "Adding Person [IP: 127.0.0.1] in the conversation")
-            windows.WaitUntil(Function() first.EditStatus.Text.StartsWith("Successfully Added"))
+            windows.WaitUntil(Function() first.EditStatus.Text = "Successfully Added Person [IP: 127.0.0.1] in the conversation")
             Assert.Equal("Add Conference Request: Do you want to accept?", windows.Messages.Last())
             windows.Pump(300)
             third.EditTextSend.Text = "from the third"
@@ -129,6 +125,7 @@ Public Class ConversationTests
             windows.Open(41318)
             Windows.Address(caller, 41319)
             caller.BtnStartConversation.PerformClick()
+            windows.WaitUntil(Function() caller.EditStatus.Text = "Connecting to Person [IP: 127.0.0.1]")
             caller.BtnStartConversation.PerformClick()
             Assert.Equal("Conversation is alreading connecting, please disconnect it first", windows.Messages.Last())
             ' Nobody listens on 41319: the call fails after MainForm's 20 seconds.
@@ -174,6 +171,7 @@ Public Class ConversationTests
             ' Nobody listens on 41324, so the add waits.
             first.TxtRemotPort.Text = "41324"
             first.BtnAddConversation.PerformClick()
+            windows.WaitUntil(Function() first.EditStatus.Text = "Adding Person [IP: 127.0.0.1] in the conversation")
             first.BtnAddConversation.PerformClick()
             Assert.Equal("Already adding into the conference", windows.Messages.Last())
         End Using
