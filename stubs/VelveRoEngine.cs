@@ -47,6 +47,7 @@ namespace Stubs {
         private readonly ByteCounter inBound = new ByteCounter(), outBound = new ByteCounter();
 
         private Socket socket;
+        private readonly byte[] received = new byte[65536];
         private int lastError;
         private bool busy, notAvailable, micMuted, spkMuted, recording;
         private int spkVolume = 125, micVolume = 125;
@@ -387,18 +388,17 @@ namespace Stubs {
         /// One timer tick: handles what arrived, ends what timed out, then sends the frames due.
         /// </summary>
         private void Work() {
-            byte[] buffer = new byte[65536];
             while (this.Online && this.socket.Available > 0) {
                 EndPoint from = new IPEndPoint(IPAddress.Any, 0);
                 int length;
                 try {
-                    length = this.socket.ReceiveFrom(buffer, ref from);
+                    length = this.socket.ReceiveFrom(this.received, ref from);
                 }
                 catch (SocketException) {
                     continue;
                 }
                 if (length > 0) {
-                    this.Handle((IPEndPoint)from, buffer[0], buffer.Skip(1).Take(length - 1).ToArray(), length);
+                    this.Handle((IPEndPoint)from, this.received[0], this.received.Skip(1).Take(length - 1).ToArray(), length);
                 }
             }
             if (this.calling != null && this.Now > this.callingDeadline) {

@@ -19,18 +19,24 @@ Public Class RecordingTests
 
     ''' <summary>Records for about a second of a conversation and saves it under a new name.</summary>
     Private Shared Function Record(windows As Windows, window As MainForm) As Short()
-        Dim wave = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString() & ".wav")
         Dim started = Date.Now
         window.ChkStartRecording.Checked = True
         windows.Pump(1000)
         window.ChkStartRecording.Checked = False
         Dim seconds = (Date.Now - started).TotalSeconds
+        Dim recorded = Save(windows, window)
+        Assert.InRange(recorded.Length, seconds * 8000 * 0.8, seconds * 8000 * 1.05)
+        Return recorded
+    End Function
+
+    ''' <summary>Saves the recording under a new name and gives its samples.</summary>
+    Private Shared Function Save(windows As Windows, window As MainForm) As Short()
+        Dim wave = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString() & ".wav")
         window.TxtSaveFileName.Text = wave
         window.BtnSaveToWave.PerformClick()
         Assert.Equal("Saved Successfully!", windows.Messages.Last())
         Dim recorded = Samples(wave)
         File.Delete(wave)
-        Assert.InRange(recorded.Length, seconds * 8000 * 0.8, seconds * 8000 * 1.05)
         Return recorded
     End Function
 
@@ -42,11 +48,7 @@ Public Class RecordingTests
             windows.StartConversation(caller, 41402)
             Assert.Contains(Record(windows, caller), Function(sample) sample <> 0)
             caller.BtnResetRecordBuffer.PerformClick()
-            Dim wave = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString() & ".wav")
-            caller.TxtSaveFileName.Text = wave
-            caller.BtnSaveToWave.PerformClick()
-            Assert.Empty(Samples(wave))
-            File.Delete(wave)
+            Assert.Empty(Save(windows, caller))
         End Using
     End Sub
 
