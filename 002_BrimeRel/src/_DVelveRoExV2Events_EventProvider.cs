@@ -47,7 +47,7 @@ namespace BrimeRel {
 		public void remove_OnAddConferenceEvent(_DVelveRoExV2Events_OnAddConferenceEventEventHandler handler) {
 			lock(this) {
 				int count;
-				count = m_aEventSinkHelpers.Count;
+				count = ((m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count);
 				int index;
 				index = 0;
 				// Matches by delegate equality, so a handler never added, or already removed,
@@ -93,7 +93,7 @@ namespace BrimeRel {
 		public void remove_OnConnectionEvent(_DVelveRoExV2Events_OnConnectionEventEventHandler handler) {
 			lock(this) {
 				int count;
-				count = m_aEventSinkHelpers.Count;
+				count = ((m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count);
 				int index;
 				index = 0;
 				if((0 < count)) {
@@ -134,7 +134,7 @@ namespace BrimeRel {
 		public void remove_OnTextEvent(_DVelveRoExV2Events_OnTextEventEventHandler handler) {
 			lock(this) {
 				int count;
-				count = m_aEventSinkHelpers.Count;
+				count = ((m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count);
 				int index;
 				index = 0;
 				if((0 < count)) {
@@ -175,7 +175,7 @@ namespace BrimeRel {
 		public void remove_OnStatusEvent(_DVelveRoExV2Events_OnStatusEventEventHandler handler) {
 			lock(this) {
 				int count;
-				count = m_aEventSinkHelpers.Count;
+				count = ((m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count);
 				int index;
 				index = 0;
 				if((0 < count)) {

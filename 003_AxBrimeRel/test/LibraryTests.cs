@@ -50,6 +50,10 @@ namespace AxBrimeRel.Tests {
                 _DVelveRoExV2Events_Event events = provider;
                 List<string> heard = new List<string>();
                 _DVelveRoExV2Events_OnStatusEventEventHandler first = (code, ip, port) => heard.Add("first " + code + " " + ip + ":" + port);
+                events.OnAddConferenceEvent -= (ip, port) => { };
+                events.OnConnectionEvent -= (ip, port) => { };
+                events.OnTextEvent -= (ip, text, type) => { };
+                events.OnStatusEvent -= first;
                 events.OnStatusEvent += first;
                 events.OnStatusEvent += (code, ip, port) => heard.Add("second " + code);
                 Assert.True(engine.Initialize(41104));
@@ -60,6 +64,7 @@ namespace AxBrimeRel.Tests {
                 engine.Connect("127.0.0.1", 41105, 20);
                 Pump();
                 provider.Dispose();
+                events.OnStatusEvent -= first;
                 engine.Disconnect();
                 engine.Connect("127.0.0.1", 41105, 20);
                 Pump();
