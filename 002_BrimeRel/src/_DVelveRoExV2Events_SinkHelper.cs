@@ -20,9 +20,9 @@ namespace BrimeRel {
 		/// </summary>
 		public int m_dwCookie;
 		
-		public void OnAddConferenceEvent(string From,int Result) {
+		public void OnAddConferenceEvent(string IP,int Port) {
 			if((m_OnAddConferenceEventDelegate != null)) {
-				m_OnAddConferenceEventDelegate(From,Result);
+				m_OnAddConferenceEventDelegate(IP,Port);
 				return;
 			}
 		}
@@ -34,16 +34,16 @@ namespace BrimeRel {
 			}
 		}
 		
-		public void OnTextEvent(string WithIP,string TextMsg,int MsgType) {
+		public void OnTextEvent(string TextMsg,string IP,int Port) {
 			if((m_OnTextEventDelegate != null)) {
-				m_OnTextEventDelegate(WithIP,TextMsg,MsgType);
+				m_OnTextEventDelegate(TextMsg,IP,Port);
 				return;
 			}
 		}
 		
-		public void OnStatusEvent(int StatusCode,string StatusText,int Port) {
+		public void OnStatusEvent(int StatusCode,string IP,int Port) {
 			if((m_OnStatusEventDelegate != null)) {
-				m_OnStatusEventDelegate(StatusCode,StatusText,Port);
+				m_OnStatusEventDelegate(StatusCode,IP,Port);
 				return;
 			}
 		}
