@@ -240,8 +240,7 @@ Public Class MainForm
         Dim returnVal As System.Object
         returnVal = MsgBox("Do you want to accept?", MsgBoxStyle.YesNo, "Internet Call from IP: " & e.iP)
 
-        ' MsgBox returns 6 for Yes and 7 for No.
-        If returnVal = 6 Then
+        If returnVal = MsgBoxResult.Yes Then
             returnVal = VelveRoExV2.AcceptIncomingCall(e.iP, e.port, 15)
             If returnVal = False Then
                 ErrorMessages()
@@ -249,9 +248,9 @@ Public Class MainForm
             End If
         End If
 
-        ' returnVal now holds the Accept result when the user chose Yes, a Boolean and never 7, so
+        ' returnVal now holds the Accept result when the user chose Yes, a Boolean and never MsgBoxResult.No, so
         ' Cancel runs only after No.
-        If returnVal = 7 Then
+        If returnVal = MsgBoxResult.No Then
             returnVal = VelveRoExV2.CancelIncomingCall(e.iP, e.port)
             If returnVal = False Then
                 ErrorMessages()
@@ -265,9 +264,9 @@ Public Class MainForm
         Dim returnVal As System.Object
         returnVal = MsgBox("Add Conference Request: Do you want to accept?", MsgBoxStyle.YesNo, "Internet Call from IP: " & e.iP)
 
-        ' Same flow as an incoming call: 6 for Yes and 7 for No. After a Yes, returnVal holds the
+        ' Same flow as an incoming call. After a Yes, returnVal holds the
         ' Accept result, so Cancel runs only after No.
-        If returnVal = 6 Then
+        If returnVal = MsgBoxResult.Yes Then
             returnVal = VelveRoExV2.AcceptAddInConf(e.iP, e.port, 15)
             If returnVal = False Then
                 ErrorMessages()
@@ -275,7 +274,7 @@ Public Class MainForm
             End If
         End If
 
-        If returnVal = 7 Then
+        If returnVal = MsgBoxResult.No Then
             returnVal = VelveRoExV2.CancelAddInConf(e.iP, e.port)
             If returnVal = False Then
                 ErrorMessages()
