@@ -11,12 +11,10 @@ namespace BrimeRel {
 		UCOMIConnectionPoint m_ConnectionPoint;
 		
 		private void Init() {
-			UCOMIConnectionPoint tmpConnectionPoint = null;
-			// Interface id of the event source interface, built from its raw bytes;
-			// FindConnectionPoint looks up the container's connection point by it.
-			Guid tmpIID = new Guid(new byte[] {242,123,245,195,214,29,246,67,176,84,104,234,40,227,50,28});
-			m_ConnectionPointContainer.FindConnectionPoint(ref tmpIID, out tmpConnectionPoint);
-			m_ConnectionPoint = ((UCOMIConnectionPoint)(tmpConnectionPoint));
+			// Interface id of the event source interface; FindConnectionPoint looks up the
+			// container's connection point by it.
+			Guid tmpIID = typeof(_DVelveRoExV2Events).GUID;
+			m_ConnectionPointContainer.FindConnectionPoint(ref tmpIID, out m_ConnectionPoint);
 			m_aEventSinkHelpers = new ArrayList();
 		}
 		
@@ -30,11 +28,9 @@ namespace BrimeRel {
 					Init();
 				}
 				_DVelveRoExV2Events_SinkHelper tmpSinkHelper = new _DVelveRoExV2Events_SinkHelper();
-				int tmpCookie;
 				// Advise comes before the list add, so a throwing Advise leaves no entry without a
 				// cookie.
-				m_ConnectionPoint.Advise(tmpSinkHelper, out tmpCookie);
-				tmpSinkHelper.m_dwCookie = tmpCookie;
+				m_ConnectionPoint.Advise(tmpSinkHelper, out tmpSinkHelper.m_dwCookie);
 				tmpSinkHelper.m_OnAddConferenceEventDelegate = handler;
 				m_aEventSinkHelpers.Add(tmpSinkHelper);
 			}
@@ -56,7 +52,7 @@ namespace BrimeRel {
 					do {
 						_DVelveRoExV2Events_SinkHelper tmpSinkHelper = ((_DVelveRoExV2Events_SinkHelper)(m_aEventSinkHelpers[index]));
 						if(((tmpSinkHelper.m_OnAddConferenceEventDelegate != null) 
-									&& tmpSinkHelper.m_OnAddConferenceEventDelegate.Equals(((object)(handler))))) {
+									&& tmpSinkHelper.m_OnAddConferenceEventDelegate.Equals(handler))) {
 							m_aEventSinkHelpers.RemoveAt(index);
 							m_ConnectionPoint.Unadvise(tmpSinkHelper.m_dwCookie);
 							// Count was read before RemoveAt, so 1 means the list is now empty;
@@ -82,9 +78,7 @@ namespace BrimeRel {
 					Init();
 				}
 				_DVelveRoExV2Events_SinkHelper tmpSinkHelper = new _DVelveRoExV2Events_SinkHelper();
-				int tmpCookie;
-				m_ConnectionPoint.Advise(tmpSinkHelper, out tmpCookie);
-				tmpSinkHelper.m_dwCookie = tmpCookie;
+				m_ConnectionPoint.Advise(tmpSinkHelper, out tmpSinkHelper.m_dwCookie);
 				tmpSinkHelper.m_OnConnectionEventDelegate = handler;
 				m_aEventSinkHelpers.Add(tmpSinkHelper);
 			}
@@ -100,7 +94,7 @@ namespace BrimeRel {
 					do {
 						_DVelveRoExV2Events_SinkHelper tmpSinkHelper = ((_DVelveRoExV2Events_SinkHelper)(m_aEventSinkHelpers[index]));
 						if(((tmpSinkHelper.m_OnConnectionEventDelegate != null) 
-									&& tmpSinkHelper.m_OnConnectionEventDelegate.Equals(((object)(handler))))) {
+									&& tmpSinkHelper.m_OnConnectionEventDelegate.Equals(handler))) {
 							m_aEventSinkHelpers.RemoveAt(index);
 							m_ConnectionPoint.Unadvise(tmpSinkHelper.m_dwCookie);
 							if((count == 1)) {
@@ -123,9 +117,7 @@ namespace BrimeRel {
 					Init();
 				}
 				_DVelveRoExV2Events_SinkHelper tmpSinkHelper = new _DVelveRoExV2Events_SinkHelper();
-				int tmpCookie;
-				m_ConnectionPoint.Advise(tmpSinkHelper, out tmpCookie);
-				tmpSinkHelper.m_dwCookie = tmpCookie;
+				m_ConnectionPoint.Advise(tmpSinkHelper, out tmpSinkHelper.m_dwCookie);
 				tmpSinkHelper.m_OnTextEventDelegate = handler;
 				m_aEventSinkHelpers.Add(tmpSinkHelper);
 			}
@@ -141,7 +133,7 @@ namespace BrimeRel {
 					do {
 						_DVelveRoExV2Events_SinkHelper tmpSinkHelper = ((_DVelveRoExV2Events_SinkHelper)(m_aEventSinkHelpers[index]));
 						if(((tmpSinkHelper.m_OnTextEventDelegate != null) 
-									&& tmpSinkHelper.m_OnTextEventDelegate.Equals(((object)(handler))))) {
+									&& tmpSinkHelper.m_OnTextEventDelegate.Equals(handler))) {
 							m_aEventSinkHelpers.RemoveAt(index);
 							m_ConnectionPoint.Unadvise(tmpSinkHelper.m_dwCookie);
 							if((count == 1)) {
@@ -164,9 +156,7 @@ namespace BrimeRel {
 					Init();
 				}
 				_DVelveRoExV2Events_SinkHelper tmpSinkHelper = new _DVelveRoExV2Events_SinkHelper();
-				int tmpCookie;
-				m_ConnectionPoint.Advise(tmpSinkHelper, out tmpCookie);
-				tmpSinkHelper.m_dwCookie = tmpCookie;
+				m_ConnectionPoint.Advise(tmpSinkHelper, out tmpSinkHelper.m_dwCookie);
 				tmpSinkHelper.m_OnStatusEventDelegate = handler;
 				m_aEventSinkHelpers.Add(tmpSinkHelper);
 			}
@@ -182,7 +172,7 @@ namespace BrimeRel {
 					do {
 						_DVelveRoExV2Events_SinkHelper tmpSinkHelper = ((_DVelveRoExV2Events_SinkHelper)(m_aEventSinkHelpers[index]));
 						if(((tmpSinkHelper.m_OnStatusEventDelegate != null) 
-									&& tmpSinkHelper.m_OnStatusEventDelegate.Equals(((object)(handler))))) {
+									&& tmpSinkHelper.m_OnStatusEventDelegate.Equals(handler))) {
 							m_aEventSinkHelpers.RemoveAt(index);
 							m_ConnectionPoint.Unadvise(tmpSinkHelper.m_dwCookie);
 							if((count == 1)) {
