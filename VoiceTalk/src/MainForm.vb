@@ -2,7 +2,8 @@ Imports AxBrimeRel
 
 ''' <summary>
 ''' Main window that drives one VelveRo control for calls, conference, text chat, volume and
-''' recording. The control methods return Object, so the comparisons here rely on Option Strict Off.
+''' recording. The control's results are kept in Object variables, so the comparisons here rely
+''' on Option Strict Off.
 ''' </summary>
 Public Class MainForm
 
@@ -83,7 +84,7 @@ Public Class MainForm
         End If
     End Sub
 
-    Private Sub CheckBoxUnavailable_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ChkUnavailable.CheckedChanged
+    Private Sub ChkUnavailable_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ChkUnavailable.CheckedChanged
         If ChkUnavailable.Checked = True Then
             VelveRoExV2.EnableNotAvailableState()
         Else
